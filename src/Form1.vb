@@ -10,9 +10,10 @@ Public Class Form1
 
         If filedialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             filepath = filedialog.FileName
+        Else
+            Exit Sub
         End If
 
-        ' A cancelled dialog leaves any earlier path set, so the previous file is read again.
         If filepath Is Nothing Then Exit Sub
         readfile()
     End Sub
@@ -24,8 +25,9 @@ Public Class Form1
     End Sub
 
     Private Sub readfile()
+        Dim f As Reader = Nothing
         Try
-            Dim f As New Reader(filepath, Endian.Little, 0, IO.FileAccess.Read, IO.FileShare.ReadWrite)
+            f = New Reader(filepath, Endian.Little, 0, IO.FileAccess.Read, IO.FileShare.ReadWrite)
             ' Both fields are 4-byte little-endian values at fixed offsets; Button2_Click must
             ' write the same offsets.
             f.Position = &HE104
@@ -34,10 +36,11 @@ Public Class Form1
             setNumericValue(skills, CInt(f.ReadUInt32))
             f.Position = &HE108
             setNumericValue(Tech, CInt(f.ReadUInt32))
-            f.Close(True, False)
 
         Catch ex As Exception
             MessageBox.Show("Could not Read save" & vbCrLf & ex.Message, "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If f IsNot Nothing Then f.Close(True, False)
         End Try
 
     End Sub

@@ -83,6 +83,9 @@ Public Class Form1Tests
         Assert.Equal({"open Autosave"}, Click("Button1", MakeSave(&HE200)))
         Assert.Equal(1234D, Field("skills").Value)
         Assert.Equal(999999999D, Field("Tech").Value)
+        Field("skills").Value = 55
+        Assert.Equal({"open Autosave"}, Click("Button1"))
+        Assert.Equal(55D, Field("skills").Value)
     End Sub
 
     <Fact>
@@ -112,6 +115,7 @@ Public Class Form1Tests
         Dim texts = Click("Button1", MakeSave(&HE106))
         Assert.Equal("open Autosave", texts(0))
         Assert.StartsWith("Could not Read save" & vbCrLf, texts(1))
+        IO.File.Open(Path.Combine(folder, "autosave"), FileMode.Open, FileAccess.ReadWrite, FileShare.None).Dispose()
 
         Dim file = MakeSave(&HE200)
         Click("Button1", file)

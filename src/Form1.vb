@@ -14,7 +14,6 @@ Public Class Form1
             Exit Sub
         End If
 
-        If filepath Is Nothing Then Exit Sub
         readfile()
     End Sub
 

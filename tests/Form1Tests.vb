@@ -112,10 +112,11 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ReadAndWriteErrorsAreShown()
-        Dim texts = Click("Button1", MakeSave(&HE106))
+        Dim shortFile = MakeSave(&HE106)
+        Dim texts = Click("Button1", shortFile)
         Assert.Equal("open Autosave", texts(0))
         Assert.StartsWith("Could not Read save" & vbCrLf, texts(1))
-        IO.File.Open(Path.Combine(folder, "autosave"), FileMode.Open, FileAccess.ReadWrite, FileShare.None).Dispose()
+        IO.File.Open(shortFile, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Dispose()
 
         Dim file = MakeSave(&HE200)
         Click("Button1", file)

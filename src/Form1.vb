@@ -20,7 +20,7 @@ Public Class Form1
     Friend Sub setNumericValue(ByVal field As NumericUpDown, ByVal value As Integer)
         ' Assigning a value outside Minimum..Maximum throws, so it is clamped first; a stored
         ' 1500000000 shows as 999999999.
-        field.Value = If(CDec(value) > field.Maximum, field.Maximum, If(CDec(value) < field.Minimum, field.Minimum, CDec(value)))
+        field.Value = If(value > field.Maximum, field.Maximum, If(value < field.Minimum, field.Minimum, value))
     End Sub
 
     Private Sub readfile()

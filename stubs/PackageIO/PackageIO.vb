@@ -52,9 +52,7 @@ Public Class Writer
     End Sub
 
     Public Sub WriteUInt32(ByVal value As UInteger)
-        For i = 0 To 3
-            file.WriteByte(CByte((value >> (8 * i)) And &HFFUI))
-        Next
+        Call New IO.BinaryWriter(file).Write(value)
     End Sub
 
     Public Sub Flush()
